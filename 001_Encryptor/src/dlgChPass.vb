@@ -30,6 +30,7 @@ Public Class dlgChPass
                 Exit Sub
             Case Validity.AllIsValid
                 key.SetValue("Data2", Obfuscate(txtNewPass.Text), RegistryValueKind.Binary)
+                My.Settings.password = txtNewPass.Text
                 svc.ExecuteCommand(133)
                 MsgBox("Password successfully changed." & vbCrLf & "NOTE: Any files you previously encrypted are now indecipherable unless you revert your password.")
                 ClearAll()
@@ -49,6 +50,7 @@ Public Class dlgChPass
     Private Sub dlgChPass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         If (My.Settings.password = "" Or IsNothing(My.Settings.password)) Then
             My.Settings.password = "newuser" 'sets the initial password to "newuser"
+            My.Computer.Registry.LocalMachine.CreateSubKey("SOFTWARE\CAESARCrypt").SetValue("Data2", Obfuscate(My.Settings.password), RegistryValueKind.Binary)
             txtCurPass.Text = My.Settings.password 'writes this string to the password change form's current password field
             txtNewPass.Focus()
         Else
