@@ -85,11 +85,14 @@ namespace CAESARInstaller.Tests
                 UseShellExecute = false,
                 RedirectStandardInput = true,
                 RedirectStandardOutput = true,
+                RedirectStandardError = true,
             };
             start.EnvironmentVariables["MONO_IOMAP"] = "all";
             start.EnvironmentVariables["MONO_REGISTRY_PATH"] = Path.Combine(folder, "registry");
             using (Process installer = Process.Start(start))
             {
+                // installutil's complaint about the test's small stand-in CAESAR.exe is not shown.
+                installer.BeginErrorReadLine();
                 installer.StandardInput.Write(input + "\n\n");
                 installer.StandardInput.Close();
                 string output = installer.StandardOutput.ReadToEnd();
