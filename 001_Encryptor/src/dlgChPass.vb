@@ -7,34 +7,38 @@ Public Class dlgChPass
     Private valid As Validity
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim key = My.Computer.Registry.LocalMachine.CreateSubKey("SOFTWARE\CAESARCrypt")
-        Dim svc As New ServiceController("CAESARCrypt")
+        Using key = My.Computer.Registry.LocalMachine.CreateSubKey("SOFTWARE\CAESARCrypt"), svc As New ServiceController("CAESARCrypt")
 
-        CheckValidity(txtNewPass.Text, txtCurPass.Text, txtConfirm.Text)
+            CheckValidity(txtNewPass.Text, txtCurPass.Text, txtConfirm.Text)
 
-        Select Case valid
-            Case Validity.RequiredIsBlank
-                MsgBox("One or more required fields are blank.")
-                ClearAll()
-                txtCurPass.Focus()
-                Exit Sub
-            Case Validity.AuthFailure
-                MsgBox("Current password incorrect. Aborting change.")
-                ClearAll()
-                txtCurPass.Focus()
-                Exit Sub
-            Case Validity.ConfirmFailure
-                MsgBox("Confirmation does not match. Aborting change.")
-                ClearAll()
-                txtCurPass.Focus()
-                Exit Sub
-            Case Validity.AllIsValid
-                key.SetValue("Data2", Obfuscate(txtNewPass.Text), RegistryValueKind.Binary)
-                My.Settings.password = txtNewPass.Text
-                svc.ExecuteCommand(133)
-                MsgBox("Password successfully changed." & vbCrLf & "NOTE: Any files you previously encrypted are now indecipherable unless you revert your password.")
-                ClearAll()
-        End Select
+            Select Case valid
+                Case Validity.RequiredIsBlank
+                    MsgBox("One or more required fields are blank.")
+                    ClearAll()
+                    txtCurPass.Focus()
+                    Exit Sub
+                Case Validity.AuthFailure
+                    MsgBox("Current password incorrect. Aborting change.")
+                    ClearAll()
+                    txtCurPass.Focus()
+                    Exit Sub
+                Case Validity.ConfirmFailure
+                    MsgBox("Confirmation does not match. Aborting change.")
+                    ClearAll()
+                    txtCurPass.Focus()
+                    Exit Sub
+                Case Validity.AllIsValid
+                    key.SetValue("Data2", Obfuscate(txtNewPass.Text), RegistryValueKind.Binary)
+                    My.Settings.password = txtNewPass.Text
+                    Try
+                        svc.ExecuteCommand(133)
+                    Catch ex As InvalidOperationException
+                        ' Thrown when the service is stopped or not installed: Data2 already holds the new password.
+                    End Try
+                    MsgBox("Password successfully changed." & vbCrLf & "NOTE: Any files you previously encrypted are now indecipherable unless you revert your password.")
+                    ClearAll()
+            End Select
+        End Using
 
         frmCrypto.Show()
         Me.Close()
@@ -50,7 +54,7 @@ Public Class dlgChPass
     Private Sub dlgChPass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         If (My.Settings.password = "" Or IsNothing(My.Settings.password)) Then
             My.Settings.password = "newuser" 'sets the initial password to "newuser"
-            My.Computer.Registry.LocalMachine.CreateSubKey("SOFTWARE\CAESARCrypt").SetValue("Data2", Obfuscate(My.Settings.password), RegistryValueKind.Binary)
+            My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\CAESARCrypt", "Data2", Obfuscate(My.Settings.password), RegistryValueKind.Binary)
             txtCurPass.Text = My.Settings.password 'writes this string to the password change form's current password field
             txtNewPass.Focus()
         Else
@@ -82,7 +86,8 @@ Public Class dlgChPass
             valid = Validity.AllIsValid
             Return valid
         Else
-            Return ""
+            valid = Validity.AuthFailure
+            Return valid
         End If
 
     End Function

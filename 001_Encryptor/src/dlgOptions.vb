@@ -21,10 +21,21 @@ Public Class dlgOptions
         ' The registry values are written before the restart so the service reads the new settings
         ' when it starts.
         UpdateSettings()
-        service.Stop()
-        ' Waits for Stopped, because Start is only valid once the service has fully stopped.
-        service.WaitForStatus(ServiceControllerStatus.Stopped)
-        service.Start()
+        Dim wasRunning As Boolean = True
+        Try
+            service.Stop()
+        Catch ex As InvalidOperationException
+            ' Stop throws when the service is already stopped or not installed; it is then left as it
+            ' is, with nothing to restart.
+            wasRunning = False
+        End Try
+        If wasRunning Then
+            ' Waits for Stopped, because Start is only valid once the service has fully stopped.
+            service.WaitForStatus(ServiceControllerStatus.Stopped)
+            service.Start()
+        End If
+        reg.Close()
+        service.Close()
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -56,6 +67,7 @@ Public Class dlgOptions
             txtAuto.Text = CStr(reg.GetValue("Dir", "None"))
         Else : txtAuto.Text = "None"
         End If
+        reg.Close()
     End Sub
 
 
@@ -65,6 +77,7 @@ Public Class dlgOptions
             Dim reg As RegistryKey = My.Computer.Registry.LocalMachine.CreateSubKey(RegKey)
             ' Dir is saved as soon as a folder is picked, so Cancel does not undo it.
             reg.SetValue("Dir", fbdAuto.SelectedPath, RegistryValueKind.String)
+            reg.Close()
 
         End If
     End Sub
@@ -92,5 +105,6 @@ Public Class dlgOptions
         reg.SetValue("RecurseDirectories", CInt(Me.cbxFolder.Checked), RegistryValueKind.DWord)
         reg.SetValue("LogErrors", CInt(Me.cbxErrorLog.Checked), RegistryValueKind.DWord)
         reg.SetValue("Obfuscate", CInt(Me.cbxObfuscate.Checked), RegistryValueKind.DWord)
+        reg.Close()
     End Sub
 End Class

@@ -54,6 +54,15 @@ Public Class EncryptorTests
                     End Sub)
         Assert.Equal(New Object() {0, 0, -1, -1, -1}, OptionValues())
         Assert.Equal("Running", service.GetValue("Status"))
+
+        'A stopped service takes the values all the same and is left stopped.
+        service.SetValue("Status", "Stopped")
+        OpenOptions(Sub(dialog)
+                        dialog.rdbAlwaysLog.Checked = True
+                        dialog.OK_Button.PerformClick()
+                    End Sub)
+        Assert.Equal(New Object() {2, 0, -1, -1, -1}, OptionValues())
+        Assert.Equal("Stopped", service.GetValue("Status"))
     End Sub
 
     <Fact>
@@ -93,6 +102,16 @@ Public Class EncryptorTests
         Assert.Equal("", dialog.txtCurPass.Text)
         ChangePassword(dialog, "first", "second", "second")
         AssertPasswordChangedTo("second", dialog)
+
+        'A stopped service gets no command, and the change holds.
+        service.SetValue("Status", "Stopped")
+        service.DeleteValue("LastCommand")
+        dialog = OpenChangePassword()
+        ChangePassword(dialog, "second", "third", "third")
+        Assert.Equal("Password successfully changed.", messages.Last().Split(ControlChars.Cr)(0))
+        Assert.Equal("third", Global.Encryptor.My.Settings.password)
+        Assert.Null(service.GetValue("LastCommand"))
+        Assert.True(dialog.IsDisposed)
     End Sub
 
     <Fact>
@@ -111,6 +130,11 @@ Public Class EncryptorTests
         Assert.Equal(stored, settings.GetValue("Data2"))
         Assert.Null(service.GetValue("LastCommand"))
         Assert.False(main.Visible)
+
+        'The saved setting takes the current password, but Data2 holds another one.
+        settings.SetValue("Data2", New SimpleAes(Global.Encryptor.My.Settings.svcKey).EncryptData(Encoding.UTF8.GetBytes("elsewhere")), RegistryValueKind.Binary)
+        ChangePassword(dialog, "current", "next", "next")
+        Assert.Equal("Current password incorrect. Aborting change.", messages.Last())
 
         dialog.Cancel_Button.PerformClick()
         Assert.True(main.Visible)

@@ -19,7 +19,7 @@ namespace System.ServiceProcess
         Paused = 7
     }
 
-    public class ServiceController
+    public class ServiceController : ComponentModel.Component
     {
         private static readonly TimeSpan WaitLimit = TimeSpan.FromSeconds(30);
         private readonly string serviceName;
@@ -47,6 +47,12 @@ namespace System.ServiceProcess
             RequireRunning("control");
             using (RegistryKey key = ServiceKey())
                 key.SetValue("LastCommand", command, RegistryValueKind.DWord);
+        }
+
+        // Holds no handle, so only disposes the component.
+        public void Close()
+        {
+            Dispose();
         }
 
         public void WaitForStatus(ServiceControllerStatus desiredStatus)
