@@ -53,6 +53,12 @@ namespace CAESARInstaller.Tests
             Run("2");
             Assert.Equal("Stopped", ServiceStatus());
             Assert.False(Directory.Exists(Path.Combine(folder, "C:", "CAESAR")));
+
+            // A service that is already stopped is uninstalled all the same.
+            Run("1");
+            StopService();
+            Run("2");
+            Assert.False(Directory.Exists(Path.Combine(folder, "C:", "CAESAR")));
         }
 
         [Fact]
@@ -66,6 +72,11 @@ namespace CAESARInstaller.Tests
             Assert.Equal("C:\\CAESAR\\auto", Values(@"software\caesarcrypt").Single(value => value.Key == "Dir").Value);
             Assert.Equal("Running", ServiceStatus());
             Assert.Contains("Finished reinstalling.", output);
+
+            // A service that is already stopped is reinstalled and started all the same.
+            StopService();
+            Assert.Contains("Finished reinstalling.", Run("3"));
+            Assert.Equal("Running", ServiceStatus());
         }
 
         [Fact]
@@ -109,6 +120,12 @@ namespace CAESARInstaller.Tests
             return XDocument.Load(file).Root.Elements("value")
                 .Select(value => ((string)value.Attribute("name"), value.Value))
                 .OrderBy(value => value.Item1, StringComparer.Ordinal);
+        }
+
+        private void StopService()
+        {
+            string values = Path.Combine(folder, "registry", "LocalMachine", "system", "currentcontrolset", "services", "caesarcrypt", "values.xml");
+            File.WriteAllText(values, File.ReadAllText(values).Replace("Running", "Stopped"));
         }
 
         private string ServiceStatus()

@@ -25,6 +25,15 @@ namespace CAESARInstaller
         /// </summary>
         private static string autoEncryptDefault = installDir + "\\auto";
 
+        /// <summary>
+        /// installutil is started by name below, and lies in the framework's own folder, which the
+        /// PATH of a normal machine does not name; so that folder is put on this process's PATH.
+        /// </summary>
+        static modMain()
+        {
+            Environment.SetEnvironmentVariable("PATH", RuntimeEnvironment.GetRuntimeDirectory() + System.IO.Path.PathSeparator + Environment.GetEnvironmentVariable("PATH"));
+        }
+
         [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization), STAThread]
         public static void Main()
         {
@@ -94,6 +103,7 @@ namespace CAESARInstaller
             // The service name must match the one the installed CAESAR.exe registers.
             ServiceController serviceController = new ServiceController("CAESARCrypt");
             serviceController.Start();
+            serviceController.Close();
             Console.WriteLine("Done.\r\nFinished installing. Press [Enter] to exit.");
         }
 
@@ -101,9 +111,21 @@ namespace CAESARInstaller
         {
             Console.WriteLine("Stopping 'CAESAR Encryption Service'");
             ServiceController serviceController = new ServiceController("CAESARCrypt");
-            // The service is stopped before installutil /u and the folder delete so its executable
-            // is not locked.
-            serviceController.Stop();
+            // The service is stopped, and waited for, before installutil /u and the folder delete so
+            // its executable is not locked.
+            try
+            {
+                serviceController.Stop();
+                serviceController.WaitForStatus(ServiceControllerStatus.Stopped);
+            }
+            catch (InvalidOperationException ex)
+            {
+                // Stop throws when the service is already stopped or not installed: there is nothing
+                // to stop.
+                ProjectData.SetProjectError(ex);
+                ProjectData.ClearProjectError();
+            }
+            serviceController.Close();
             Console.WriteLine("Done.\r\n");
             Console.WriteLine("Uninstalling 'CAESAR Encryption Service'");
             Interaction.Shell("installutil /u " + installDir + "\\CAESAR.exe", AppWinStyle.NormalNoFocus, true, -1);
@@ -121,7 +143,18 @@ namespace CAESARInstaller
             ServiceController serviceController = new ServiceController("CAESARCrypt");
             // The same controller is reused for Start after the reinstall; registry defaults are
             // reset before the service runs again.
-            serviceController.Stop();
+            try
+            {
+                serviceController.Stop();
+                serviceController.WaitForStatus(ServiceControllerStatus.Stopped);
+            }
+            catch (InvalidOperationException ex)
+            {
+                // Stop throws when the service is already stopped or not installed: there is nothing
+                // to stop.
+                ProjectData.SetProjectError(ex);
+                ProjectData.ClearProjectError();
+            }
             Console.WriteLine("Done.\r\n");
             Console.WriteLine("\r\nResetting Registry values...");
             WriteDefaultRegistryValues();
@@ -134,6 +167,7 @@ namespace CAESARInstaller
             Console.WriteLine("Done.\r\n");
             Console.WriteLine("Restarting 'CAESAR Encryption Service'...");
             serviceController.Start();
+            serviceController.Close();
             Console.WriteLine("Done.\r\nFinished reinstalling. Press [Enter] to exit.");
         }
 
@@ -196,6 +230,7 @@ namespace CAESARInstaller
             registryKey.SetValue("Processing", 0, RegistryValueKind.DWord);
             registryKey.SetValue("Dir", autoEncryptDefault, RegistryValueKind.String);
             registryKey.SetValue("FirstRun", -1, RegistryValueKind.DWord);
+            registryKey.Close();
         }
     }
 }
