@@ -113,18 +113,7 @@ namespace CAESARInstaller
             ServiceController serviceController = new ServiceController("CAESARCrypt");
             // The service is stopped, and waited for, before installutil /u and the folder delete so
             // its executable is not locked.
-            try
-            {
-                serviceController.Stop();
-                serviceController.WaitForStatus(ServiceControllerStatus.Stopped);
-            }
-            catch (InvalidOperationException ex)
-            {
-                // Stop throws when the service is already stopped or not installed: there is nothing
-                // to stop.
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
-            }
+            StopService(serviceController);
             serviceController.Close();
             Console.WriteLine("Done.\r\n");
             Console.WriteLine("Uninstalling 'CAESAR Encryption Service'");
@@ -143,18 +132,7 @@ namespace CAESARInstaller
             ServiceController serviceController = new ServiceController("CAESARCrypt");
             // The same controller is reused for Start after the reinstall; registry defaults are
             // reset before the service runs again.
-            try
-            {
-                serviceController.Stop();
-                serviceController.WaitForStatus(ServiceControllerStatus.Stopped);
-            }
-            catch (InvalidOperationException ex)
-            {
-                // Stop throws when the service is already stopped or not installed: there is nothing
-                // to stop.
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
-            }
+            StopService(serviceController);
             Console.WriteLine("Done.\r\n");
             Console.WriteLine("\r\nResetting Registry values...");
             WriteDefaultRegistryValues();
@@ -169,6 +147,22 @@ namespace CAESARInstaller
             serviceController.Start();
             serviceController.Close();
             Console.WriteLine("Done.\r\nFinished reinstalling. Press [Enter] to exit.");
+        }
+
+        private static void StopService(ServiceController serviceController)
+        {
+            try
+            {
+                serviceController.Stop();
+                serviceController.WaitForStatus(ServiceControllerStatus.Stopped);
+            }
+            catch (InvalidOperationException ex)
+            {
+                // Stop throws when the service is already stopped or not installed: there is nothing
+                // to stop.
+                ProjectData.SetProjectError(ex);
+                ProjectData.ClearProjectError();
+            }
         }
 
         private static void CopyProgramFiles()
