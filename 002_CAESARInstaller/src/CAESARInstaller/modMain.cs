@@ -3,8 +3,6 @@ using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using Microsoft.Win32;
 using System;
-using System.ComponentModel;
-using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using System.ServiceProcess;
 
@@ -34,47 +32,36 @@ namespace CAESARInstaller
             Environment.SetEnvironmentVariable("PATH", RuntimeEnvironment.GetRuntimeDirectory() + System.IO.Path.PathSeparator + Environment.GetEnvironmentVariable("PATH"));
         }
 
-        [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization), STAThread]
+        [STAThread]
         public static void Main()
         {
             Console.Clear();
             Console.WriteLine("Welcome to the CAESAR Installer.");
             Console.WriteLine("Select an option by entering a number:\r\n\r\n0 = Exit\r\n1 = Install CAESAR\r\n2 = Uninstall CAESAR\r\n3 = Reinstall CAESAR");
-            string a = Console.ReadLine();
-            string b = a;
+            string choice = Console.ReadLine();
             // Input is compared as exact text, so " 1" or an empty line falls through to the retry
             // branch.
-            if (Operators.CompareString(b, Conversions.ToString(0), false) == 0)
+            if (choice == "0")
             {
                 ProjectData.EndApp();
             }
+            else if (choice == "1")
+            {
+                Install();
+            }
+            else if (choice == "2")
+            {
+                Uninstall();
+            }
+            else if (choice == "3")
+            {
+                Reinstall();
+            }
             else
             {
-                if (Operators.CompareString(b, Conversions.ToString(1), false) == 0)
-                {
-                    Install();
-                }
-
-                else
-                {
-                    if (Operators.CompareString(b, Conversions.ToString(2), false) == 0)
-                    {
-                        Uninstall();
-                    }
-                    else
-                    {
-                        if (Operators.CompareString(b, Conversions.ToString(3), false) == 0)
-                        {
-                            Reinstall();
-                        }
-                        else
-                        {
-                            // Any other input reruns Main recursively; each retry also adds a
-                            // pending ReadKey when the stack unwinds.
-                            Main();
-                        }
-                    }
-                }
+                // Any other input reruns Main recursively; each retry also adds a pending ReadKey
+                // when the stack unwinds.
+                Main();
             }
             // Keeps the console window open after the chosen action finishes.
             Console.ReadKey();
@@ -156,12 +143,10 @@ namespace CAESARInstaller
                 serviceController.Stop();
                 serviceController.WaitForStatus(ServiceControllerStatus.Stopped);
             }
-            catch (InvalidOperationException ex)
+            catch (InvalidOperationException)
             {
                 // Stop throws when the service is already stopped or not installed: there is nothing
                 // to stop.
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
             }
         }
 
@@ -180,16 +165,13 @@ namespace CAESARInstaller
 
         private static void CreateShortCut(string FileName, string Title)
         {
-            IWshRuntimeLibrary.IWshShortcut iWshShortcut;
-            IWshRuntimeLibrary.WshShell wshShell;
             try
             {
                 // The shell object is created by class id through late binding, so no interop
                 // assembly must be registered.
                 Guid clsid = new Guid("72C24DD5-D70A-438B-8A42-98424B88AFB8");
-                wshShell = (IWshRuntimeLibrary.WshShell)Activator.CreateInstance(Marshal.GetTypeFromCLSID(clsid));
-                iWshShortcut = (IWshRuntimeLibrary.IWshShortcut)wshShell.CreateShortcut(FileName);
-                IWshRuntimeLibrary.IWshShortcut shortcut = iWshShortcut;
+                IWshRuntimeLibrary.WshShell wshShell = (IWshRuntimeLibrary.WshShell)Activator.CreateInstance(Marshal.GetTypeFromCLSID(clsid));
+                IWshRuntimeLibrary.IWshShortcut shortcut = (IWshRuntimeLibrary.IWshShortcut)wshShell.CreateShortcut(FileName);
                 shortcut.TargetPath = installDir + "\\Encryptor.exe";
                 // 1 is the normal window style for the launched program.
                 shortcut.WindowStyle = 1;
@@ -200,12 +182,9 @@ namespace CAESARInstaller
                 shortcut.Arguments = string.Empty;
                 shortcut.Save();
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                // Any failure is recorded and cleared at once, so a missing shortcut never stops
-                // the install.
-                ProjectData.SetProjectError(ex);
-                ProjectData.ClearProjectError();
+                // Any failure is ignored, so a missing shortcut never stops the install.
             }
         }
 
