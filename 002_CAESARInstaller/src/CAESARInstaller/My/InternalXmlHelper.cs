@@ -3,7 +3,6 @@ using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Diagnostics;
-using System.Runtime.CompilerServices;
 using System.Xml.Linq;
 namespace CAESARInstaller.My
 {
@@ -75,7 +74,7 @@ namespace CAESARInstaller.My
                 while (enumerator.MoveNext())
                 {
                     XElement current = enumerator.Current;
-                    current.SetAttributeValue(name, (object)value);
+                    current.SetAttributeValue(name, value);
                 }
             }
         }
@@ -87,7 +86,7 @@ namespace CAESARInstaller.My
 
         public static void set_AttributeValue(XElement source, XName name, string value)
         {
-            source.SetAttributeValue(name, (object)value);
+            source.SetAttributeValue(name, value);
         }
 
         /// <summary>
@@ -101,7 +100,7 @@ namespace CAESARInstaller.My
                 return null;
             else
             {
-                return new XAttribute(name, RuntimeHelpers.GetObjectValue(value));
+                return new XAttribute(name, value);
             }
         }
 
@@ -110,8 +109,8 @@ namespace CAESARInstaller.My
         {
             // The namespace is kept as an annotation so RemoveNamespaceAttributes can later
             // compare it by identity with in-scope namespaces.
-            XAttribute xAttribute = new XAttribute(name, (object)ns.NamespaceName);
-            xAttribute.AddAnnotation((object)ns);
+            XAttribute xAttribute = new XAttribute(name, ns.NamespaceName);
+            xAttribute.AddAnnotation(ns);
             return xAttribute;
         }
 
@@ -181,88 +180,90 @@ namespace CAESARInstaller.My
         {
             if (e != null)
             {
-                XAttribute xAttribute1 = e.FirstAttribute;
-                while (xAttribute1 != null) {
-                // The next attribute is captured first because Remove would unlink the current one
-                // and break the walk.
-                XAttribute nextAttribute = xAttribute1.NextAttribute;
-                
-                if (xAttribute1.IsNamespaceDeclaration)
+                XAttribute attribute = e.FirstAttribute;
+                while (attribute != null)
                 {
-                    XNamespace xNamespace1 = xAttribute1.Annotation<XNamespace>();
-                    string localName = xAttribute1.Name.LocalName;
-                    
-                    if (xNamespace1 != null)
-                    {
-                        // The two arrays are read in parallel, so they must have equal length;
-                        // index i of the prefixes pairs with index i of the namespaces.
-                        if (inScopePrefixes != null && inScopeNs != null)
-                        {
-                            int num1 = inScopePrefixes.Length - 1;
-                            int index = 0;
-                            
-                            while (index <= num1) {
-                                string str = inScopePrefixes[index];
-                                XNamespace xNamespace2 = inScopeNs[index];
-                                
-                                // A matching prefix ends the search whether or not its namespace
-                                // matches; a differing namespace leaves the declaration in place.
-                                if (localName.Equals(str))
-                                {
-                                    if (xNamespace1 == xNamespace2)
-                                        xAttribute1.Remove();
-                                    // Cleared so the later steps treat this declaration as
-                                    // handled.
-                                    xAttribute1 = (XAttribute)null;
-                                    break;
-                                }
-                                        index = checked(index + 1);
-                            }
-                        }
-                        
-                        if (xAttribute1 != null)
-                        {
-                            // Same prefix test against declarations already collected from sibling
-                            // or child elements.
-                            if (attributes != null)
-                            {
-                                int num1 = attributes.Count - 1;
-                                int index = 0;
-                                
-                                while (index <= num1) {
-                                    XAttribute xAttribute2 = attributes[index];
-                                    string localName1 = xAttribute2.Name.LocalName;
-                                    XNamespace xNamespace2 = xAttribute2.Annotation<XNamespace>();
-                                    if (xNamespace2 != null)
-                                    {
-                                        if (localName.Equals(localName1))
-                                        {
-                                            if (xNamespace1 == xNamespace2)
-                                                xAttribute1.Remove();
-                                            xAttribute1 = (XAttribute)null;
-                                            break;
-                                        }
-                                    }
-                                    
-                                    index = checked(index + 1);
-                                }
-                            }
-                    
-                        // Reaching here means the declaration is new; it is detached and kept in
-                        // attributes, which must then be non-null.
-                        if (xAttribute1 != null)
-                            {
-                                xAttribute1.Remove();
-                            attributes.Add(xAttribute1);
-                                
-                            }
-                        }
-                    }
-                }
+                    // The next attribute is captured first because Remove would unlink the current
+                    // one and break the walk.
+                    XAttribute nextAttribute = attribute.NextAttribute;
 
-                
-                xAttribute1 = nextAttribute;
+                    if (attribute.IsNamespaceDeclaration)
+                    {
+                        XNamespace ns = attribute.Annotation<XNamespace>();
+                        string localName = attribute.Name.LocalName;
+
+                        if (ns != null)
+                        {
+                            // The two arrays are read in parallel, so they must have equal length;
+                            // index i of the prefixes pairs with index i of the namespaces.
+                            if (inScopePrefixes != null && inScopeNs != null)
+                            {
+                                int lastIndex = inScopePrefixes.Length - 1;
+                                int index = 0;
+
+                                while (index <= lastIndex)
+                                {
+                                    string prefix = inScopePrefixes[index];
+                                    XNamespace inScopeNamespace = inScopeNs[index];
+
+                                    // A matching prefix ends the search whether or not its
+                                    // namespace matches; a differing namespace leaves the
+                                    // declaration in place.
+                                    if (localName.Equals(prefix))
+                                    {
+                                        if (ns == inScopeNamespace)
+                                            attribute.Remove();
+                                        // Cleared so the later steps treat this declaration as
+                                        // handled.
+                                        attribute = null;
+                                        break;
+                                    }
+                                    index++;
+                                }
+                            }
+
+                            if (attribute != null)
+                            {
+                                // Same prefix test against declarations already collected from
+                                // sibling or child elements.
+                                if (attributes != null)
+                                {
+                                    int lastIndex = attributes.Count - 1;
+                                    int index = 0;
+
+                                    while (index <= lastIndex)
+                                    {
+                                        XAttribute collected = attributes[index];
+                                        string collectedName = collected.Name.LocalName;
+                                        XNamespace collectedNamespace = collected.Annotation<XNamespace>();
+                                        if (collectedNamespace != null)
+                                        {
+                                            if (localName.Equals(collectedName))
+                                            {
+                                                if (ns == collectedNamespace)
+                                                    attribute.Remove();
+                                                attribute = null;
+                                                break;
+                                            }
+                                        }
+
+                                        index++;
+                                    }
+                                }
+
+                                // Reaching here means the declaration is new; it is detached and
+                                // kept in attributes, which must then be non-null.
+                                if (attribute != null)
+                                {
+                                    attribute.Remove();
+                                    attributes.Add(attribute);
+                                }
+                            }
+                        }
                     }
+
+                    attribute = nextAttribute;
+                }
             }
             return e;
         }
