@@ -59,8 +59,8 @@ namespace CAESARInstaller
             }
             else
             {
-                // Any other input reruns Main recursively; each retry also adds a pending ReadKey
-                // when the stack unwinds.
+                // Any other input reruns Main recursively; each retry also adds a
+                // pending ReadKey when the stack unwinds.
                 Main();
             }
             // Keeps the console window open after the chosen action finishes.

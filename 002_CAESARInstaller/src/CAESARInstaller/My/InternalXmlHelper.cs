@@ -183,8 +183,8 @@ namespace CAESARInstaller.My
                 XAttribute attribute = e.FirstAttribute;
                 while (attribute != null)
                 {
-                    // The next attribute is captured first because Remove would unlink the current
-                    // one and break the walk.
+                    // The next attribute is captured first because Remove would unlink the current one
+                    // and break the walk.
                     XAttribute nextAttribute = attribute.NextAttribute;
 
                     if (attribute.IsNamespaceDeclaration)
@@ -206,9 +206,8 @@ namespace CAESARInstaller.My
                                     string prefix = inScopePrefixes[index];
                                     XNamespace inScopeNamespace = inScopeNs[index];
 
-                                    // A matching prefix ends the search whether or not its
-                                    // namespace matches; a differing namespace leaves the
-                                    // declaration in place.
+                                    // A matching prefix ends the search whether or not its namespace
+                                    // matches; a differing namespace leaves the declaration in place.
                                     if (localName.Equals(prefix))
                                     {
                                         if (ns == inScopeNamespace)
@@ -224,8 +223,8 @@ namespace CAESARInstaller.My
 
                             if (attribute != null)
                             {
-                                // Same prefix test against declarations already collected from
-                                // sibling or child elements.
+                                // Same prefix test against declarations already collected from sibling
+                                // or child elements.
                                 if (attributes != null)
                                 {
                                     int lastIndex = attributes.Count - 1;
@@ -251,8 +250,8 @@ namespace CAESARInstaller.My
                                     }
                                 }
 
-                                // Reaching here means the declaration is new; it is detached and
-                                // kept in attributes, which must then be non-null.
+                                // Reaching here means the declaration is new; it is detached and kept in
+                                // attributes, which must then be non-null.
                                 if (attribute != null)
                                 {
                                     attribute.Remove();
