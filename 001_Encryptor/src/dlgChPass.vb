@@ -103,9 +103,9 @@ Public Class dlgChPass
         Return skey.EncryptData(System.Text.Encoding.UTF8.GetBytes(input))
     End Function
 
-    Private Shared Function Deobfuscate(ByVal key As Byte()) As String
+    Private Shared Function Deobfuscate(ByVal encrypted As Byte()) As String
         Dim skey As SimpleAes = New SimpleAes(My.Settings.svcKey)
-        Return New String(System.Text.Encoding.UTF8.GetChars(skey.DecryptData(key)))
+        Return New String(System.Text.Encoding.UTF8.GetChars(skey.DecryptData(encrypted)))
     End Function
 
 End Class

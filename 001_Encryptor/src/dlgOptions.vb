@@ -92,9 +92,7 @@ Public Class dlgOptions
 
     Private Function Obfuscate(ByVal input As String) As Object
         Dim encryptor As New SimpleAes(My.Settings.svcKey)
-        Dim result As Object = encryptor.EncryptData(Encoding.UTF8.GetBytes(input))
-
-        Return result
+        Return encryptor.EncryptData(Encoding.UTF8.GetBytes(input))
     End Function
 
     Private Sub UpdateSettings()
