@@ -117,7 +117,7 @@ Public Class EncryptorTests
     <Fact>
     Public Sub ChangePasswordRefusesABlankFieldAWrongPasswordOrAnUnconfirmedOneAndCancelGoesBack()
         Global.Encryptor.My.Settings.password = "current"
-        settings.SetValue("Data2", New SimpleAes(Global.Encryptor.My.Settings.svcKey).EncryptData(Encoding.UTF8.GetBytes("current")), RegistryValueKind.Binary)
+        settings.SetValue("Data2", Encrypted("current"), RegistryValueKind.Binary)
         Dim stored = settings.GetValue("Data2")
 
         Dim dialog As dlgChPass = OpenChangePassword()
@@ -132,7 +132,7 @@ Public Class EncryptorTests
         Assert.False(main.Visible)
 
         'The saved setting takes the current password, but Data2 holds another one.
-        settings.SetValue("Data2", New SimpleAes(Global.Encryptor.My.Settings.svcKey).EncryptData(Encoding.UTF8.GetBytes("elsewhere")), RegistryValueKind.Binary)
+        settings.SetValue("Data2", Encrypted("elsewhere"), RegistryValueKind.Binary)
         ChangePassword(dialog, "current", "next", "next")
         Assert.Equal("Current password incorrect. Aborting change.", messages.Last())
 
@@ -198,6 +198,11 @@ Public Class EncryptorTests
         Assert.True(main.Visible)
         Assert.True(dialog.IsDisposed)
     End Sub
+
+    'A password as Encryptor stores it in Data2.
+    Private Shared Function Encrypted(ByVal password As String) As Byte()
+        Return New SimpleAes(Global.Encryptor.My.Settings.svcKey).EncryptData(Encoding.UTF8.GetBytes(password))
+    End Function
 
     'Mono's message box paints its text itself and keeps it in a private field.
     Private Shared Function MessageText(ByVal box As Form) As String

@@ -65,7 +65,7 @@ namespace CAESARInstaller.Tests
         public void ReinstallResetsTheDefaultsAndRestartsTheService()
         {
             Run("1");
-            string values = Path.Combine(folder, "registry", "LocalMachine", "software", "caesarcrypt", "values.xml");
+            string values = ValuesFile(@"software\caesarcrypt");
             File.WriteAllText(values, File.ReadAllText(values).Replace("C:\\CAESAR\\auto", "/elsewhere"));
             Assert.Equal("/elsewhere", Values(@"software\caesarcrypt").Single(value => value.Key == "Dir").Value);
             string output = Run("3");
@@ -116,16 +116,21 @@ namespace CAESARInstaller.Tests
         /// <summary>The values of a HKEY_LOCAL_MACHINE key as Mono's registry keeps them on disk, by name.</summary>
         private System.Collections.Generic.IEnumerable<(string Key, string Value)> Values(string key)
         {
-            string file = Path.Combine(new[] { folder, "registry", "LocalMachine" }.Concat(key.Split('\\')).Concat(new[] { "values.xml" }).ToArray());
-            return XDocument.Load(file).Root.Elements("value")
+            return XDocument.Load(ValuesFile(key)).Root.Elements("value")
                 .Select(value => ((string)value.Attribute("name"), value.Value))
                 .OrderBy(value => value.Item1, StringComparer.Ordinal);
         }
 
         private void StopService()
         {
-            string values = Path.Combine(folder, "registry", "LocalMachine", "system", "currentcontrolset", "services", "caesarcrypt", "values.xml");
+            string values = ValuesFile(@"system\currentcontrolset\services\caesarcrypt");
             File.WriteAllText(values, File.ReadAllText(values).Replace("Running", "Stopped"));
+        }
+
+        /// <summary>The file in which Mono's registry keeps the values of a HKEY_LOCAL_MACHINE key.</summary>
+        private string ValuesFile(string key)
+        {
+            return Path.Combine(new[] { folder, "registry", "LocalMachine" }.Concat(key.Split('\\')).Concat(new[] { "values.xml" }).ToArray());
         }
 
         private string ServiceStatus()
